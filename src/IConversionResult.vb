@@ -1,0 +1,6 @@
+''' <summary>
+''' Wraps a conversion's output; Result returns the converted value.
+''' </summary>
+Public Interface IConversionResult(Of ResultType)
+    Function Result() As ResultType
+End Interface
