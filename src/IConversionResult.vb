@@ -3,4 +3,5 @@
 ''' </summary>
 Public Interface IConversionResult(Of ResultType)
     Function Result() As ResultType
+    ReadOnly Property Name As String
 End Interface

@@ -15,6 +15,6 @@ Public Class RecordedPackageResponse
     Private m_Package As String
 
     Public Sub New(package As String)
-
+        Me.m_Package = package
     End Sub
 End Class

@@ -12,7 +12,7 @@ Namespace PellavelState
         ''' county name, aborts the whole batch and nothing is returned.
         ''' </summary>
         Public Function Convert(Of TypeToConvert)(ByVal itemToConvert As TypeToConvert) As List(Of RensaVan.PellavelState.Marriage) Implements RensaVan.Converter.IConvertible(Of System.Collections.Generic.List(Of RensaVan.PellavelState.Marriage)).Convert
-            Dim licenses As List(Of MarriageLicense) = CType(itemToConvert, List(Of MarriageLicense))
+            Dim licenses As List(Of MarriageLicense) = CType(CObj(itemToConvert), List(Of MarriageLicense))
             Dim export As New List(Of Marriage)
             Dim _lic As MarriageLicense
             For Each _lic In licenses
@@ -191,8 +191,9 @@ Namespace PellavelState
                     Case Else
                         r.IsUnknown = True
                 End Select
+            Else
+                r.IsUnknown = True
             End If
-            r.IsUnknown = True
             Return r
         End Function
 
