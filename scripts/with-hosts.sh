@@ -9,6 +9,7 @@ set -u
 cd "$(dirname "$0")/.."
 export RENSAVAN_FTP_ROOT="${RENSAVAN_FTP_ROOT:-$(mktemp -d)}"
 mkdir -p "$RENSAVAN_FTP_ROOT/marriage" "$RENSAVAN_FTP_ROOT/exports"
+echo "FTP server folder: $RENSAVAN_FTP_ROOT"
 dotnet build stubs/ServiceStandIn -v q -nologo || exit 1
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u rensavan -P ftp-pass -w -d "$RENSAVAN_FTP_ROOT" \
   > "$RENSAVAN_FTP_ROOT.ftp.log" 2>&1 &
