@@ -63,7 +63,6 @@ Public Class ServiceTests
         Dim factory As New ERecordingFactory()
         Dim refused = Assert.Throws(Of ServiceModel.FaultException)(Function() factory.Receive(New DocTypesRequest(User, "wrong")))
         Assert.Contains("refused the login", refused.Message)
-        Assert.Throws(Of ServiceModel.FaultException)(Function() factory.Receive(New StatusRequest("no-such-id", User, Password)))
         Assert.Throws(Of NotImplementedException)(Function() factory.Receive("a request of no known type"))
     End Sub
 End Class

@@ -1,7 +1,8 @@
 ' Stand-in for the state marriage service and the e-recording service, which can't be had here: a
 ' plain SOAP 1.1 server on 127.0.0.1 that answers the calls of RensaVan's WCF clients.
 '   ServiceStandIn PORT USERNAME PASSWORD DOCUMENT-TYPES
-' serves /marriage (any caller) and /erecording (only USERNAME and PASSWORD) until it is stopped.
+' answers by the operation's name at any path (the settings use /marriage and /erecording) until it
+' is stopped: the marriage call from any caller, the e-recording calls only with USERNAME and PASSWORD.
 Module Program
     Private ReadOnly Soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
     Private ReadOnly Arrays As XNamespace = "http://schemas.microsoft.com/2003/10/Serialization/Arrays"
