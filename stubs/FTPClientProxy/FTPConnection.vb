@@ -7,7 +7,6 @@ Namespace FTPClientProxy
     End Enum
 
     Public Enum FTPFileTransferType
-        Binary
         Text
     End Enum
 
