@@ -31,7 +31,7 @@ Public Class ERecordingFactory
     ''' </summary>
     Private Sub ValidationCallback(ByVal sender As Object, ByVal e As Schema.ValidationEventArgs)
         _errorMessage = e.Message
-        _xmlIsInvalid = False
+        _xmlIsInvalid = True
     End Sub
 
 

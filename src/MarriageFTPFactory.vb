@@ -53,12 +53,15 @@ Public Class MarriageFTPFactory
                     filestream.Position = 0
 
                     ftp.Open(credentials.Address, credentials.Username, credentials.Password)
-                    If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
-                        ftp.SetCurrentDirectory(credentials.DefaultDirectory)
-                    End If
+                    Try
+                        If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
+                            ftp.SetCurrentDirectory(credentials.DefaultDirectory)
+                        End If
 
-                    ftp.SendStream(filestream, conversionResult.Name, FTPClientProxy.FTPFileTransferType.Text)
-                    ftp.Close()
+                        ftp.SendStream(filestream, conversionResult.Name, FTPClientProxy.FTPFileTransferType.Text)
+                    Finally
+                        ftp.Close()
+                    End Try
                 End Using
             End Using
             _exportResult.Successful = True

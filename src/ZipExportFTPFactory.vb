@@ -42,17 +42,20 @@ Public Class ZipExportFTPFactory
                 filestream.Position = 0
 
                 ftp.Open(credentials.Address, credentials.Username, credentials.Password, mode)
-                If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
-                    ftp.SetCurrentDirectory(credentials.DefaultDirectory)
-                End If
+                Try
+                    If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
+                        ftp.SetCurrentDirectory(credentials.DefaultDirectory)
+                    End If
 
-                ' The name uses local time as MM-dd-yyyy hhmmss, where hh is a 12-hour clock with
-                ' no AM/PM marker.
-                ftp.SendStream(filestream, "BrateNo Export " & Format(Now(), "MM-dd-yyyy hhmmss") & ".zip", FTPClientProxy.FTPFileTransferType.Text)
-                ftp.Close()
+                    ' The name uses local time as MM-dd-yyyy HHmmss, on a 24-hour clock.
+                    ftp.SendStream(filestream, "BrateNo Export " & Format(Now(), "MM-dd-yyyy HHmmss") & ".zip", FTPClientProxy.FTPFileTransferType.Binary)
+                Finally
+                    ftp.Close()
+                End Try
 
             End Using
             _exportResult.Successful = True
+            _exportResult.Message = Nothing
         Catch ex As Exception
             Domain.EventManager.LogError(ex)
             _errorMessage = ex.Message
@@ -77,15 +80,19 @@ Public Class ZipExportFTPFactory
                 filestream.Position = 0
 
                 ftp.Open(credentials.Address, credentials.Username, credentials.Password)
-                If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
-                    ftp.SetCurrentDirectory(credentials.DefaultDirectory)
-                End If
+                Try
+                    If Not String.IsNullOrEmpty(credentials.DefaultDirectory) Then
+                        ftp.SetCurrentDirectory(credentials.DefaultDirectory)
+                    End If
 
-                ftp.SendStream(filestream, "BrateNo Export " & Format(Now(), "MM-dd-yyyy hhmmss") & ".zip", FTPClientProxy.FTPFileTransferType.Text)
-                ftp.Close()
+                    ftp.SendStream(filestream, "BrateNo Export " & Format(Now(), "MM-dd-yyyy HHmmss") & ".zip", FTPClientProxy.FTPFileTransferType.Binary)
+                Finally
+                    ftp.Close()
+                End Try
 
             End Using
             _exportResult.Successful = True
+            _exportResult.Message = Nothing
         Catch ex As Exception
             Domain.EventManager.LogError(ex)
             _errorMessage = ex.Message

@@ -67,6 +67,7 @@ Public Class ConversionTests
         Assert.Null(religious.Bride.DateOfDivorce)
         Assert.Equal(MaritalStatus.Widowed, civil.Bride.MaritalStatus)
         Assert.Equal(#8/8/2018#, civil.Bride.DateOfSpouseDeath.Value)
+        Assert.Null(civil.Bride.DateOfDivorce)
         Assert.Null(civil.Bride.DivorceLocation)
     End Sub
 

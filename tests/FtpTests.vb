@@ -51,15 +51,15 @@ Public Class FtpTests
     End Sub
 
     ''' <summary>
-    ''' A zip with a fixed date; its bytes hold no CR LF, which the factory's Text transfer would change.
+    ''' A zip with a fixed date whose stored entry holds CR LF, which a text transfer would change.
     ''' </summary>
     Private Function newZip() As MemoryStream
         Dim stream As New MemoryStream()
         Using archive As New Compression.ZipArchive(stream, Compression.ZipArchiveMode.Create, True)
-            Dim entry = archive.CreateEntry("licenses.txt")
+            Dim entry = archive.CreateEntry("licenses.txt", Compression.CompressionLevel.NoCompression)
             entry.LastWriteTime = #1/2/2026#
             Using writer As New StreamWriter(entry.Open())
-                writer.Write("2026-0417 Lee Doe")
+                writer.Write("2026-0417 Lee Doe" & vbCrLf & "2026-0418 Cole Ruiz")
             End Using
         End Using
         Return stream

@@ -312,7 +312,7 @@ Namespace PellavelState
                     person.DivorceLocation = New CountryStateLocation With {.Country = c.CountryName, .State = c.StateName}
                 End If
             End If
-            If party.DateEnded.HasValue Then
+            If person.MaritalStatus = MaritalStatus.Divorced AndAlso party.DateEnded.HasValue Then
                 person.DateOfDivorce = party.DateEnded
             End If
             If person.MaritalStatus = MaritalStatus.Widowed Then

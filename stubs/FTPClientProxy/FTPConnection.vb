@@ -8,6 +8,7 @@ Namespace FTPClientProxy
 
     Public Enum FTPFileTransferType
         Text
+        Binary
     End Enum
 
     ''' <summary>
