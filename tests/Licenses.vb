@@ -29,7 +29,7 @@ Friend Module Licenses
         license.PartyToLicense(MarriagePartyType.Bride) = bride
         license.PartyToLicense(MarriagePartyType.Groom) = New MarriageParty With {
             .FirstName = "John", .LastName = "Doe", .GenderMale = True, .DOB = #7/9/1990#, .POB = 53,
-            .RaceID = 99, .Education = 42, .PrevEndReasonID = 2, .MarriageCount = 2, .DateEnded = #1/5/2020#,
+            .RaceID = 99, .Education = 42, .PrevEndReasonID = 2, .DateEnded = #1/5/2020#,
             .PreviousMarriageLocation = "5", .State = 0, .DecryptedSsn = ""}
         Return license
     End Function

@@ -2,7 +2,7 @@ Imports MarriageLicenseModule.Domain
 Imports MarriageLicenseModule.Data
 Namespace PellavelState
     Partial Public Class PellavelStateConverter
-        Implements RensaVan.Converter.IConvertible(Of System.Collections.Generic.List(Of RensaVan.PellavelState.Marriage))
+        Implements Converter.IConvertible(Of List(Of Marriage))
         Private _endReasons As List(Of IValidator)
 
         ''' <summary>
@@ -11,36 +11,35 @@ Namespace PellavelState
         ''' empty list for an empty input. An exception on any single license, such as an unknown
         ''' county name, aborts the whole batch and nothing is returned.
         ''' </summary>
-        Public Function Convert(Of TypeToConvert)(ByVal itemToConvert As TypeToConvert) As List(Of RensaVan.PellavelState.Marriage) Implements RensaVan.Converter.IConvertible(Of System.Collections.Generic.List(Of RensaVan.PellavelState.Marriage)).Convert
+        Public Function Convert(Of TypeToConvert)(ByVal itemToConvert As TypeToConvert) As List(Of Marriage) Implements Converter.IConvertible(Of List(Of Marriage)).Convert
             Dim licenses As List(Of MarriageLicense) = CType(CObj(itemToConvert), List(Of MarriageLicense))
             Dim export As New List(Of Marriage)
-            Dim _lic As MarriageLicense
-            For Each _lic In licenses
-                export.Add(convertLicense(_lic))
+            For Each license As MarriageLicense In licenses
+                export.Add(convertLicense(license))
             Next
             Return export
         End Function
 
-        Private Function convertLicense(ByVal l As MarriageLicense) As Marriage
-            Dim mel As New Marriage
-            mel.Bride = convertBride(l)
-            mel.Groom = convertGroom(l)
-            mel.CeremonySignature = convertCeremonySignature(l)
-            mel.CeremonyType = convertCeremonyType(l)
+        Private Function convertLicense(ByVal license As MarriageLicense) As Marriage
+            Dim record As New Marriage
+            record.Bride = convertBride(license)
+            record.Groom = convertGroom(license)
+            record.CeremonySignature = convertCeremonySignature(license)
+            record.CeremonyType = convertCeremonyType(license)
             ' DateOfCeremony is a non-nullable Date, so Date.MinValue stands for a missing
             ' marriage date.
-            mel.DateOfCeremony = If(l.MarriageDate.HasValue, l.MarriageDate.Value, Date.MinValue)
-            mel.IssuingCounty = convertCounty(l)
+            record.DateOfCeremony = If(license.MarriageDate.HasValue, license.MarriageDate.Value, Date.MinValue)
+            record.IssuingCounty = convertCounty(license)
             ' Expiration is derived from the application date, not from the ceremony date.
-            mel.LicenseExpirationDate = MarriageDataFactory.GetExpirationDate(l.ApplicationDate)
-            mel.LicenseSignature = convertCountySignature(l)
-            mel.LocalFileNumber = l.Number
-            mel.Officiant = convertCountyOfficial(l)
-            mel.PlaceOfMarriage = convertCeremonyLocation(l)
-            mel.Witness1 = convertWitness1(l)
-            mel.Witness2 = convertWitness2(l)
+            record.LicenseExpirationDate = MarriageDataFactory.GetExpirationDate(license.ApplicationDate)
+            record.LicenseSignature = convertCountySignature(license)
+            record.LocalFileNumber = license.Number
+            record.Officiant = convertCountyOfficial(license)
+            record.PlaceOfMarriage = convertCeremonyLocation(license)
+            record.Witness1 = convertWitness1(license)
+            record.Witness2 = convertWitness2(license)
 
-            Return mel
+            Return record
         End Function
         Private Function convertCeremonySignature(ByVal license As MarriageLicense) As Signature
             Dim sig As New Signature
@@ -77,23 +76,21 @@ Namespace PellavelState
         Private Function convertCountyOfficial(ByVal license As MarriageLicense) As Officiant
             Dim countyOfficial As New Officiant
             countyOfficial.Address = convertToOfficiantAddress(license.Officiant)
-            ' Name and title are read through the MarriageWitness view of the officiant, as are
-            ' its address fields.
-            countyOfficial.FirstName = CType(license.Officiant, MarriageWitness).FirstName
-            countyOfficial.LastName = CType(license.Officiant, MarriageWitness).LastName
-            countyOfficial.Title = CType(license.Officiant, MarriageWitness).Title
+            countyOfficial.FirstName = license.Officiant.FirstName
+            countyOfficial.LastName = license.Officiant.LastName
+            countyOfficial.Title = license.Officiant.Title
             Return countyOfficial
         End Function
         Private Function convertToOfficiantAddress(ByVal official As MarriageOfficiant) As Address
-            Dim sConverter As New CountryConverter(CType(official, MarriageWitness).StateId)
+            Dim sConverter As New CountryConverter(official.StateId)
             Dim ad As New Address
-            ad.AddressLine1 = CType(official, MarriageWitness).Street
-            ad.City = CType(official, MarriageWitness).City
+            ad.AddressLine1 = official.Street
+            ad.City = official.City
             ad.Country = sConverter.CountryName
             ad.State = sConverter.StateName
             ' A missing officiant ZIP is sent as 99999 rather than empty. The party residence ZIP
             ' gets no such default.
-            ad.Zip = If(String.IsNullOrEmpty(CType(official, MarriageWitness).Zip), "99999", CType(official, MarriageWitness).Zip)
+            ad.Zip = If(String.IsNullOrEmpty(official.Zip), "99999", official.Zip)
             Return ad
         End Function
         Private Function convertCeremonyLocation(ByVal license As MarriageLicense) As Location
@@ -233,7 +230,7 @@ Namespace PellavelState
                 p.Mother.Gender = "F"
             End If
         End Sub
-        Private Function parentHasValidValues(ByVal parent As MarriagePartyParent)
+        Private Function parentHasValidValues(ByVal parent As MarriagePartyParent) As Boolean
             If parent Is Nothing Then
                 Return False
             End If
@@ -281,21 +278,16 @@ Namespace PellavelState
         Private Function convertMaritalStatus(ByVal party As MarriageParty, ByVal person As Participant) As MaritalStatus
 
             Dim ms As MaritalStatus = MaritalStatus.Single
-            Dim marriageCount As Integer = 1
             Dim endReason As MarriageEndReason = MarriageDataFactory.GetSingleValidation(TypeDefinition.ValidationType.EndReason, party.PrevEndReasonID, False)
             Select Case endReason.ExportValue
                 Case 0
-                    marriageCount = party.MarriageCount
                     ms = MaritalStatus.Single
                 Case 1
-                    marriageCount = party.MarriageCount
                     ms = MaritalStatus.Widowed
                 Case 2
                     ms = MaritalStatus.Divorced
-                    marriageCount = party.MarriageCount
                 Case 3
                     ms = MaritalStatus.Annulment
-                    marriageCount = party.MarriageCount
             End Select
 
             person.IsFirstMarriage = If(party.IsFirstMarriage = False, "No", "Yes")

@@ -19,7 +19,6 @@ Namespace Global.MarriageLicenseModule.Domain
         Public Property State As Integer
         Public Property Zip As String
         Public Property IsFirstMarriage As Boolean
-        Public Property MarriageCount As Integer
         Public Property PrevEndReasonID As Integer
         Public Property DateEnded As Date?
         Public Property PreviousMarriageLocation As String
