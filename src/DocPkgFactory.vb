@@ -20,7 +20,7 @@ Public Class DocPkgFactory
     ''' reading a result.
     ''' </summary>
     Public Overrides Function Send(Of TypeToSend)(ByVal itemToSend As TypeToSend, ByVal type As ConversionType) As AExportResult
-        Dim result = _conversionFactory.Convert(itemToSend, type)
+        _conversionFactory.Convert(itemToSend, type)
         Return Nothing
     End Function
 

@@ -23,7 +23,7 @@ Public Class ERecordingConversionFactory
     Implements Converter.IConvertible(Of AResult)
 
     Public Function Convert(Of TypeToConvert)(ByVal itemToConvert As TypeToConvert) As AResult Implements Converter.IConvertible(Of AResult).Convert
-        Dim request = TryCast(CObj(itemToConvert), ARequest)
+        Dim request = TryCast(itemToConvert, ARequest)
         If TypeOf request Is DocTypesRequest Then
             Return New DocTypeResponse(callService(Function(service) service.GetDocumentTypes(request.Username, request.Password)))
         ElseIf TypeOf request Is StatusRequest Then

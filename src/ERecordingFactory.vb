@@ -21,9 +21,7 @@ Public Class ERecordingFactory
     Public Overrides Function Receive(Of TypeToReceive)(ByVal itemToReceive As TypeToReceive) As AResult
 
         Dim factory As New ERecordingConversionFactory()
-        Dim conversion As AResult = factory.Convert(Of TypeToReceive)(itemToReceive)
-
-        Return conversion
+        Return factory.Convert(itemToReceive)
     End Function
 
     ''' <summary>

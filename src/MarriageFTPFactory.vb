@@ -37,8 +37,7 @@ Public Class MarriageFTPFactory
 
         Try
             Dim ftp = New FTPClientProxy.FTPConnection()
-            Dim conversionResult As IConversionResult(Of String) = Nothing
-            conversionResult = _conversionFactory.Convert(itemToSend, type)
+            Dim conversionResult As IConversionResult(Of String) = _conversionFactory.Convert(itemToSend, type)
 
             Dim credentials As FTPCredential = DataController.Options.GetMarriageLicenseFTPCredentials()
 

@@ -6,13 +6,13 @@ Public Class StatusRequest
 
     Public Property Package() As String
         Get
-            Return m_pacakage
+            Return m_package
         End Get
         Set(value As String)
-            m_pacakage = value
+            m_package = value
         End Set
     End Property
-    Private m_pacakage As String
+    Private m_package As String
 
     Public Property PackageId() As String
         Get
