@@ -1,5 +1,5 @@
 ''' <summary>
-''' J2: licenses into the state's Marriage records, and the converter's rules.
+''' Licenses into the state's Marriage records, and the converter's rules.
 ''' </summary>
 Public Class ConversionTests
     Private ReadOnly religious As Marriage

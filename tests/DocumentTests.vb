@@ -1,5 +1,5 @@
 ''' <summary>
-''' J6: the document factories send and return Nothing, and cannot receive.
+''' The document factories send and return Nothing, and cannot receive.
 ''' </summary>
 Public Class DocumentTests
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J3 and J4 against the FTP server that scripts/with-hosts.sh starts.
+''' The marriage license XML upload and the zip export against the FTP server that scripts/with-hosts.sh starts.
 ''' </summary>
 Public Class FtpTests
     Private ReadOnly exports As String = Path.Combine(Licenses.FtpRoot, "exports")

@@ -1,7 +1,8 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' J1 and J5 against stubs/ServiceStandIn, and J7: failures are logged to Trace.
+''' The state marriage service and the e-recording calls against stubs/ServiceStandIn, and failures
+''' logged to Trace.
 ''' </summary>
 Public Class ServiceTests
     Private Const User As String = "clerk", Password As String = "erecord-pass"

@@ -9,10 +9,10 @@ Module Program
             newLicense("2026-0502", "Civil", "Laramie", "Ada", "Cole", "Ben", "Ruiz")}
 
         Dim service As MarriageServiceResult = New MarriageServiceFactory("", ServiceEndpoint.PellavelStateMarriageLicense).Send(licenses, ConversionType.DefinedType)
-        Console.WriteLine("J1 state marriage service: Successful " & service.Successful & ", messages: " & String.Join("; ", service.ErrorMessages))
+        Console.WriteLine("State marriage service: Successful " & service.Successful & ", messages: " & String.Join("; ", service.ErrorMessages))
 
         Dim marriageFtp As New MarriageFTPFactory("")
-        Console.WriteLine("J3 marriage licenses as XML over FTP: Successful " & marriageFtp.Send(licenses, ConversionType.XML).Successful & " " & marriageFtp.ErrorMessage)
+        Console.WriteLine("Marriage licenses as XML over FTP: Successful " & marriageFtp.Send(licenses, ConversionType.XML).Successful & " " & marriageFtp.ErrorMessage)
 
         Dim credentials = DataController.Options.GetMarriageLicenseFTPCredentials()
         credentials.DefaultDirectory = "exports"
@@ -23,18 +23,18 @@ Module Program
             End Using
         End Using
         Dim export = New ZipExportFTPFactory("", credentials).Send(zip, ConversionType.None, FTPClientProxy.FTPMode.Passive)
-        Console.WriteLine("J4 zip export of " & zip.Length & " bytes over FTP: Successful " & export.Successful & " " & export.Message)
+        Console.WriteLine("Zip export of " & zip.Length & " bytes over FTP: Successful " & export.Successful & " " & export.Message)
 
         Dim eRecording As New ERecordingFactory()
         Dim id = CType(eRecording.Receive(New SubmitPackageRequest("<package>" & licenses(0).Number & "</package>", "clerk", "erecord-pass")), SubmitPackageResponse).Package
-        Console.WriteLine("J5 submitted package id: " & id)
-        Console.WriteLine("J5 status: " & CType(eRecording.Receive(New StatusRequest(id, "clerk", "erecord-pass")), StatusResponse).Package)
-        Console.WriteLine("J5 recorded package: " & CType(eRecording.Receive(New RecordedPackageRequest(id, "clerk", "erecord-pass")), RecordedPackageResponse).Package)
-        Console.WriteLine("J5 rejected package: " & CType(eRecording.Receive(New RejectedPackageRequest(id, "clerk", "erecord-pass")), RejectedPackageResponse).Package)
-        Console.WriteLine("J5 document types: " & CType(eRecording.Receive(New DocTypesRequest("clerk", "erecord-pass")), DocTypeResponse).Package)
+        Console.WriteLine("Submitted e-recording package id: " & id)
+        Console.WriteLine("E-recording status: " & CType(eRecording.Receive(New StatusRequest(id, "clerk", "erecord-pass")), StatusResponse).Package)
+        Console.WriteLine("Recorded package: " & CType(eRecording.Receive(New RecordedPackageRequest(id, "clerk", "erecord-pass")), RecordedPackageResponse).Package)
+        Console.WriteLine("Rejected package: " & CType(eRecording.Receive(New RejectedPackageRequest(id, "clerk", "erecord-pass")), RejectedPackageResponse).Package)
+        Console.WriteLine("Document types: " & CType(eRecording.Receive(New DocTypesRequest("clerk", "erecord-pass")), DocTypeResponse).Package)
 
         Dim documentPackage = New DocPkgFactory().Send("<package>" & licenses(1).Number & "</package>", ConversionType.XML)
-        Console.WriteLine("J6 document package converted, result is Nothing: " & (documentPackage Is Nothing))
+        Console.WriteLine("Document package converted, result is Nothing: " & (documentPackage Is Nothing))
     End Sub
 
     Private Function newLicense(number As String, ceremony As String, county As String, brideFirst As String, brideLast As String, groomFirst As String, groomLast As String) As MarriageLicense
