@@ -7,7 +7,7 @@ Public Interface IEventLog
     ReadOnly Property UserId As Integer
     ReadOnly Property EventDateTime As Date?
     ReadOnly Property Details As String
-    ReadOnly Property ItemType As RensaVan.Domain.TypeDefinition.EventLogType
+    ReadOnly Property ItemType As TypeDefinition.EventLogType
     ReadOnly Property ItemId As Integer
     ReadOnly Property Workstation As String
     ReadOnly Property EntryDateTime As Date?

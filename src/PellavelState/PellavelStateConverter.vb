@@ -331,7 +331,7 @@ Namespace PellavelState
                 Return Nothing
             End If
         End Function
-        Private Function convertToWitness(ByVal licenseWitness As MarriageLicenseModule.Domain.MarriageWitness) As Witness
+        Private Function convertToWitness(ByVal licenseWitness As MarriageWitness) As Witness
             Dim w As New Witness
             w.Name = licenseWitness.Name
             Dim conv As New CountryConverter(licenseWitness.StateId)
